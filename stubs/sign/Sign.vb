@@ -23,37 +23,39 @@ Module Sign
         Try
             Dim SiS As String = args(first)
             Dim Signed As String = args(first + 1)
+            Dim Cert As String = args(first + 2)
+            Dim Key As String = args(first + 3)
 
-            Tell(verbose, "Reading key " & args(first + 3))
+            Tell(verbose, "Reading key " & Key)
             Dim pem As Object
-            Using reader As New StreamReader(args(first + 3))
+            Using reader As New StreamReader(Key)
                 pem = New PemReader(reader, New Password(args(first + 4))).ReadObject()
             End Using
             ' The traditional form gives a key pair, PKCS#8 the private key alone.
             If TypeOf pem Is AsymmetricCipherKeyPair Then pem = CType(pem, AsymmetricCipherKeyPair).Private
-            Dim key As AsymmetricKeyParameter = TryCast(pem, AsymmetricKeyParameter)
-            If key Is Nothing OrElse Not key.IsPrivate Then Throw New IOException("no private key in " & args(first + 3))
+            Dim privateKey As AsymmetricKeyParameter = TryCast(pem, AsymmetricKeyParameter)
+            If privateKey Is Nothing OrElse Not privateKey.IsPrivate Then Throw New IOException("no private key in " & Key)
 
-            Tell(verbose, "Reading certificate " & args(first + 2))
-            Dim cert As X509Certificate
-            Using stream As Stream = File.OpenRead(args(first + 2))
-                cert = New X509CertificateParser().ReadCertificate(stream)
+            Tell(verbose, "Reading certificate " & Cert)
+            Dim certificate As X509Certificate
+            Using stream As Stream = File.OpenRead(Cert)
+                certificate = New X509CertificateParser().ReadCertificate(stream)
             End Using
-            If cert Is Nothing Then Throw New IOException("no certificate in " & args(first + 2))
+            If certificate Is Nothing Then Throw New IOException("no certificate in " & Cert)
 
             Tell(verbose, "Signing " & SiS)
             Dim package As Byte() = File.ReadAllBytes(SiS)
             Dim algorithm As String = "SHA256withRSA"
-            If TypeOf key Is ECPrivateKeyParameters Then algorithm = "SHA256withECDSA"
-            If TypeOf key Is DsaPrivateKeyParameters Then algorithm = "SHA256withDSA"
+            If TypeOf privateKey Is ECPrivateKeyParameters Then algorithm = "SHA256withECDSA"
+            If TypeOf privateKey Is DsaPrivateKeyParameters Then algorithm = "SHA256withDSA"
             Dim signer As ISigner = SignerUtilities.GetSigner(algorithm)
-            signer.Init(True, key)
+            signer.Init(True, privateKey)
             signer.BlockUpdate(package, 0, package.Length)
             Dim signature As Byte() = signer.GenerateSignature()
 
             Tell(verbose, "Checking the signature with the certificate")
             Dim verifier As ISigner = SignerUtilities.GetSigner(algorithm)
-            verifier.Init(False, cert.GetPublicKey())
+            verifier.Init(False, certificate.GetPublicKey())
             verifier.BlockUpdate(package, 0, package.Length)
             If Not verifier.VerifySignature(signature) Then Throw New IOException("the certificate does not match the key")
 
@@ -61,7 +63,7 @@ Module Sign
             Using output As Stream = File.Create(Signed)
                 output.Write(package, 0, package.Length)
                 output.Write(signature, 0, signature.Length)
-                Dim der As Byte() = cert.GetEncoded()
+                Dim der As Byte() = certificate.GetEncoded()
                 output.Write(der, 0, der.Length)
             End Using
             Return 0

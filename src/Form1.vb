@@ -22,20 +22,22 @@ Partial Public Class Form1
 
 
     Private Sub BrowseSiS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BrowseSiS.Click
-        OpenSiSDialog.ShowDialog()
-        ' The dialog result is not checked, so the box gets whatever FileName holds, which is
-        ' empty if nothing was ever picked.
-        txtSiSFile.Text = OpenSiSDialog.FileName
+        ' Only a picked file replaces what the box holds; Cancel leaves it.
+        If OpenSiSDialog.ShowDialog() = DialogResult.OK Then
+            txtSiSFile.Text = OpenSiSDialog.FileName
+        End If
     End Sub
 
     Private Sub BrowseCert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BrowseCert.Click
-        OpenCertDialog.ShowDialog()
-        txtCertFile.Text = OpenCertDialog.FileName
+        If OpenCertDialog.ShowDialog() = DialogResult.OK Then
+            txtCertFile.Text = OpenCertDialog.FileName
+        End If
     End Sub
 
     Private Sub BrowseKey_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BrowseKey.Click
-        OpenKeyDialog.ShowDialog()
-        txtKeyFile.Text = OpenKeyDialog.FileName
+        If OpenKeyDialog.ShowDialog() = DialogResult.OK Then
+            txtKeyFile.Text = OpenKeyDialog.FileName
+        End If
     End Sub
 
 
@@ -45,9 +47,9 @@ Partial Public Class Form1
         Dim warning As String
 
         Dim SiS As String = txtSiSFile.Text
-        ' Lowercases the whole path, then swaps every ".sis" for ".signed.sis". For example,
-        ' "C:\Pkg\App.SISX" becomes "c:\pkg\app.signed.sisx".
-        Dim Signed As String = SiS.ToLower.Replace(".sis", ".signed.sis")
+        ' Puts ".signed" before the file's extension, which is lowercased; the folder and name
+        ' stay as typed. For example, "C:\Pkg\App.SISX" becomes "C:\Pkg\App.signed.sisx".
+        Dim Signed As String = Path.ChangeExtension(SiS, ".signed" & Path.GetExtension(SiS).ToLower)
         Dim Cert As String = txtCertFile.Text
         Dim key As String = txtKeyFile.Text
         Dim Password As String = txtPassword.Text
@@ -73,16 +75,16 @@ Partial Public Class Form1
         ' Each argument is wrapped in quotes so that paths with spaces reach sign.exe as single
         ' arguments.
         Dim sign_id As System.Diagnostics.Process = System.Diagnostics.Process.Start(SignCmd, SignParams)
-        ' The check below relies on sign.exe finishing within these five seconds, because the
-        ' process is not waited on.
-        System.Threading.Thread.Sleep(5000)
+        ' Wait for sign.exe, however long it takes.
+        sign_id.WaitForExit()
 
-        ' Success is judged only by whether the signed file exists, not by the exit code.
-        If File.Exists(Signed) Then
+        ' Success needs sign.exe's exit code 0, as a signed file may be left from an earlier run.
+        If sign_id.ExitCode = 0 AndAlso File.Exists(Signed) Then
             MsgBox("File signed and saved as " & Signed & ".")
         Else
             MsgBox("File signing failed. Maybe certificate is wrong, or you entered the wrong password?")
         End If
+        sign_id.Dispose()
 
     End Sub
 

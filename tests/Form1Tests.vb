@@ -49,7 +49,7 @@ Public Class Form1Tests
         window.BeginInvoke(New MethodInvoker(AddressOf CType(window.Controls(name), Button).PerformClick))
     End Sub
 
-    ' A fresh folder with the package, the test certificate and key; lowercase, as Sign lowercases the path.
+    ' A fresh folder with the package, the test certificate and key.
     Private Function MakeFolder() As String
         Dim folder As String = Path.Combine(Path.GetTempPath(), "signsis-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(folder)
@@ -135,19 +135,26 @@ Public Class Form1Tests
     Public Sub Sign_WritesTheSignedCopy()
         Dim folder As String = MakeFolder()
         Dim signed As String = Path.Combine(folder, "app.signed.sis")
+        ' sign.exe is waited on, not given a fixed five seconds.
+        Dim clock As Stopwatch = Stopwatch.StartNew()
         Assert.Equal("File signed and saved as " & signed & ".", SignWith(folder, "secret"))
+        Assert.InRange(clock.ElapsedMilliseconds, 0, 4999)
         Dim package() As Byte = File.ReadAllBytes(Path.Combine(folder, "app.sis"))
         Assert.Equal(package, File.ReadAllBytes(signed).Take(package.Length))
     End Sub
 
-    ' A blank box or a wrong password: the message says why, and no signed copy is written.
+    ' A blank box or a wrong password: the message says why, and no signed copy is written;
+    ' one left from an earlier run is not taken for this run's.
     <Theory>
-    <InlineData("", "The following fields are blank and need to be fill in: Password ")>
-    <InlineData("wrong", "File signing failed. Maybe certificate is wrong, or you entered the wrong password?")>
-    Public Sub Sign_Refused_WritesNothing(ByVal password As String, ByVal message As String)
+    <InlineData("", "The following fields are blank and need to be fill in: Password ", False)>
+    <InlineData("wrong", "File signing failed. Maybe certificate is wrong, or you entered the wrong password?", False)>
+    <InlineData("wrong", "File signing failed. Maybe certificate is wrong, or you entered the wrong password?", True)>
+    Public Sub Sign_Refused_WritesNothing(ByVal password As String, ByVal message As String, ByVal leftover As Boolean)
         Dim folder As String = MakeFolder()
+        Dim signed As String = Path.Combine(folder, "app.signed.sis")
+        If leftover Then File.WriteAllText(signed, "an earlier run")
         Assert.Equal(message, SignWith(folder, password))
-        Assert.False(File.Exists(Path.Combine(folder, "app.signed.sis")))
+        Assert.Equal(leftover, File.Exists(signed))
     End Sub
 
 End Class

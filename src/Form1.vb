@@ -74,17 +74,17 @@ Partial Public Class Form1
         Dim SignParams As String = "-v " & """" & SiS & """" & " " & """" & Signed & """" & " " & """" & Cert & """" & " " & """" & key & """" & " " & """" & Password & """"
         ' Each argument is wrapped in quotes so that paths with spaces reach sign.exe as single
         ' arguments.
-        Dim sign_id As System.Diagnostics.Process = System.Diagnostics.Process.Start(SignCmd, SignParams)
+        Dim SignProcess As System.Diagnostics.Process = System.Diagnostics.Process.Start(SignCmd, SignParams)
         ' Wait for sign.exe, however long it takes.
-        sign_id.WaitForExit()
+        SignProcess.WaitForExit()
 
         ' Success needs sign.exe's exit code 0, as a signed file may be left from an earlier run.
-        If sign_id.ExitCode = 0 AndAlso File.Exists(Signed) Then
+        If SignProcess.ExitCode = 0 AndAlso File.Exists(Signed) Then
             MsgBox("File signed and saved as " & Signed & ".")
         Else
             MsgBox("File signing failed. Maybe certificate is wrong, or you entered the wrong password?")
         End If
-        sign_id.Dispose()
+        SignProcess.Dispose()
 
     End Sub
 
